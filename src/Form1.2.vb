@@ -13,7 +13,7 @@ Partial Public Class form1
     ''' Keeps the parallel lists aligned, so that one row reads as one point across every column:
     ''' the other lists follow this row's scroll position and selection.
     ''' </summary>
-    Private Sub longitudelist3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles longitudelist3.SelectedIndexChanged
+    Private Sub longitudelist3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles longitudelist3.SelectedIndexChanged, longitudelist2.SelectedIndexChanged, longitudelist1.SelectedIndexChanged, latitudelist3.SelectedIndexChanged, latitudelist2.SelectedIndexChanged, latitudelist1.SelectedIndexChanged, distancelist.SelectedIndexChanged
 
         modif1 = 1
         ' Lists are synced in pairs: each latitude list follows its longitude partner, num_point
@@ -27,11 +27,13 @@ Partial Public Class form1
         ' Skipped while eff1 is 1, because during a deletion the row indices shift under this
         ' handler.
         If (eff1 = 0) Then
-            ' The row is read from longitudelist2, then pushed to every list, and Label13 shows it
-            ' one-based, e.g. row 4 shows 5; -1, meaning nothing selected, clears every selection.
-            num_chang1 = longitudelist2.SelectedIndex
+            ' The row is read from the list that changed, then pushed to every list, and Label13
+            ' shows it one-based, e.g. row 4 shows 5; -1, meaning nothing selected, clears every
+            ' selection.
+            num_chang1 = sender.SelectedIndex
             Label13.Text = num_chang1 + 1
             distancelist.SelectedIndex = num_chang1
+            longitudelist2.SelectedIndex = num_chang1
             latitudelist1.SelectedIndex = num_chang1
             longitudelist1.SelectedIndex = num_chang1
             latitudelist2.SelectedIndex = num_chang1
