@@ -136,6 +136,57 @@ Partial Public Class form1
     End Sub
 
     ''' <summary>
+    ''' Takes the point typed in the boxes of the chosen format (type_coord) and distgps into the
+    ''' current zone: over the selected row when a row was picked for editing (modif1), else as the
+    ''' next point. The zone's lists are then rebuilt from the arrays, and Button3_Click, with no row
+    ''' selected, redraws the map.
+    ''' </summary>
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
+        Dim lat, lon As Double
+        Dim ligne As Integer = latitudelist1.Items.Count
+
+        Try
+            Select Case type_coord
+                Case 1
+                    lat = CDbl(latitudedec.Text)
+                    lon = CDbl(longitudedec.Text)
+                Case 2
+                    lat = CDbl(latitudedeg.Text) + CDbl(latitudeminute.Text) / 60 + CDbl(latitudeseconde.Text) / 3600
+                    lon = CDbl(longitudedeg.Text) + CDbl(longitudeminute.Text) / 60 + CDbl(longitudeseconde.Text) / 3600
+                Case 3
+                    lat = CDbl(latitudedeg.Text) + CDbl(latitudeminutedec.Text) / 60
+                    lon = CDbl(longitudedeg.Text) + CDbl(longitudeminutedec.Text) / 60
+            End Select
+
+            If (modif1 = 1 And latitudelist1.SelectedIndex >= 0) Then
+                ligne = latitudelist1.SelectedIndex
+            Else
+                num_chang1_tab(numeroZR.Value) = ligne
+                type_pt_tab(numeroZR.Value, ligne) = 0
+            End If
+            latitude_tab(numeroZR.Value, ligne) = lat
+            longitude_tab(numeroZR.Value, ligne) = lon
+            distance_gps_tab(numeroZR.Value, ligne) = CLng(1000 * Convert.ToSingle(distgps.Text))
+        Catch ex As Exception
+            MessageBox.Show("echec.")
+            MessageBox.Show(ex.Message)
+            Exit Sub
+        End Try
+
+        eff1 = 1
+        numeroZR_ValueChanged(sender, e)
+        type_pt.Items.Clear()
+        For i = 0 To num_chang1_tab(numeroZR.Value)
+            type_pt.Items.Add(LibelleTypeDepuisCode(type_pt_tab(numeroZR.Value, i)))
+        Next
+        eff1 = 0
+        modif1 = 0
+        point_tot = distancelist.Items.Count
+        pts_tot.Text = point_tot
+        Button3_Click(sender, e)
+    End Sub
+
+    ''' <summary>
     ''' Rebuilds every list for the newly selected zone: first the average and distance rows from
     ''' moyenne_tab and distance_tab, then the coordinate rows from latitude_tab, longitude_tab and
     ''' distance_gps_tab.
@@ -302,10 +353,10 @@ Partial Public Class form1
                         Label10.Text = j.ToString()
 
                         ' Sends the distance as a UInt32 in BitConverter's machine byte order,
-                        ' little-endian on x86 and x64, so 12345 goes out as 39 30 00 00 hex; a
-                        ' negative value raises OverflowException, handled by the general Catch
-                        ' below.
-                        Dim uint32Bytes As Byte() = BitConverter.GetBytes(Convert.ToUInt32(Math.Round(distance_gps_tab(j, i))))
+                        ' little-endian on x86 and x64, so 12345 goes out as 39 30 00 00 hex, with
+                        ' the point's type code in the top two bits; a negative value raises
+                        ' OverflowException, handled by the general Catch below.
+                        Dim uint32Bytes As Byte() = BitConverter.GetBytes(Convert.ToUInt32(Math.Round(distance_gps_tab(j, i))) Or (CUInt(type_pt_tab(j, i)) << 30))
                         SerialPort1.Write(uint32Bytes, 0, 4)
                         ' Blocks until 4 bytes come back, and these must equal the 4 just sent.
                         Dim retourBytes24() As Byte = LireOctetsExactement(SerialPort1, 4)

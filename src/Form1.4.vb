@@ -162,8 +162,9 @@ Partial Public Class form1
     ''' <summary>
     ''' Reads the chosen file twice. The first pass counts lines into j; the second splits each line
     ''' on ';', taking elem(1) as the distance, elem(2) as latitude and elem(3) as longitude. Lines
-    ''' whose distance is below dist_minimale are dropped. Each drop sets a step l, and only every
-    ''' l-th remaining line is kept, which keeps the list near 256 points.
+    ''' whose distance is below dist_minimale are dropped. The step l is set from the line count
+    ''' and again at each drop, and only every l-th remaining line is kept, which keeps the list
+    ''' near 256 points.
     ''' </summary>
     Private Sub fichiercst_Click(sender As Object, e As EventArgs) Handles fichiercst.Click
 
@@ -221,6 +222,7 @@ Partial Public Class form1
 
                 ' Rewinds the stream so the second pass starts again at the first line.
                 MyRead.BaseStream.Seek(0, IO.SeekOrigin.Begin)    ' Back to the top 
+                l = Ceiling(j / 256)
 
                 Do
                     ligne = MyRead.ReadLine()
@@ -609,7 +611,7 @@ Partial Public Class form1
             If valeur = 121 Then
 
                 distancelist.Items.Add(envoi_octets(i))
-                SerialPort1.Write(envoi_octets(i))
+                SerialPort1.Write(envoi_octets, i, 1)
 
             End If
 
@@ -628,7 +630,7 @@ Partial Public Class form1
             If valeur = 120 Then
 
                 distancelist.Items.Add(envoi_octets(i + 1))
-                SerialPort1.Write(envoi_octets(i + 1))
+                SerialPort1.Write(envoi_octets, i + 1, 1)
             End If
 
             ' Together with the For step, this advances i by two per pass, one for each byte sent.
