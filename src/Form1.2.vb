@@ -68,6 +68,7 @@ Partial Public Class form1
             longitudelist2.Items.RemoveAt(num_chang1)
             latitudelist3.Items.RemoveAt(num_chang1)
             longitudelist3.Items.RemoveAt(num_chang1)
+            If (num_chang1 < type_pt.Items.Count) Then type_pt.Items.RemoveAt(num_chang1)
             ' num_point drops its last entry rather than the deleted row, so numbering stays 1..n
             ' after the removal.
             num_point.Items.RemoveAt(num_point.Items.Count - 1)
@@ -86,6 +87,7 @@ Partial Public Class form1
                 latitude_tab(numeroZR.Value, i) = latitude_tab(numeroZR.Value, i + 1)
                 longitude_tab(numeroZR.Value, i) = longitude_tab(numeroZR.Value, i + 1)
                 distance_gps_tab(numeroZR.Value, i) = distance_gps_tab(numeroZR.Value, i + 1)
+                type_pt_tab(numeroZR.Value, i) = type_pt_tab(numeroZR.Value, i + 1)
             Next
 
             ' Keeps the zone's last index in step with the list, so the display and send loops
@@ -175,10 +177,6 @@ Partial Public Class form1
 
         eff1 = 1
         numeroZR_ValueChanged(sender, e)
-        type_pt.Items.Clear()
-        For i = 0 To num_chang1_tab(numeroZR.Value)
-            type_pt.Items.Add(LibelleTypeDepuisCode(type_pt_tab(numeroZR.Value, i)))
-        Next
         eff1 = 0
         modif1 = 0
         point_tot = distancelist.Items.Count
@@ -189,7 +187,7 @@ Partial Public Class form1
     ''' <summary>
     ''' Rebuilds every list for the newly selected zone: first the average and distance rows from
     ''' moyenne_tab and distance_tab, then the coordinate rows from latitude_tab, longitude_tab and
-    ''' distance_gps_tab.
+    ''' distance_gps_tab and type_pt_tab.
     ''' </summary>
     Private Sub numeroZR_ValueChanged(sender As Object, e As EventArgs) Handles numeroZR.ValueChanged
         liste_moy.Items.Clear()
@@ -202,6 +200,7 @@ Partial Public Class form1
         longitudelist3.Items.Clear()
         distancelist.Items.Clear()
         num_point.Items.Clear()
+        type_pt.Items.Clear()
 
         latitudedec.Text = ""
         longitudedec.Text = ""
@@ -263,6 +262,7 @@ Partial Public Class form1
             longitudelist3.Items.Add(longitudedeg.Text + "' " + longitudeminutedec.Text)
             distancelist.Items.Add(distgps.Text)
             num_point.Items.Add(i + 1)
+            type_pt.Items.Add(LibelleTypeDepuisCode(type_pt_tab(numeroZR.Value, i)))
             num_chang1 = i
             Label13.Text = i + 1
 

@@ -19,11 +19,13 @@ Public Module TravauxTests
 
     Public Sub EnregistrerFichierZone()
         Dim f = Fenetre()
-        Fichier("zone.txt", Zone)
+        Fichier("zone.txt", "2.3,48.8,0.5,CH", "2.35,48.85,1.2,PK", "2.36,48.86,1.3")
         Cliquer(f.ouvrir_combine)
+        f.latitudelist1.SelectedIndex = 0
+        Cliquer(f.Button3)
         Dim chemin = Fichier("enregistre.txt")
         Cliquer(f.enregistrer)
-        Egal("2.35,48.85,1.2,CP|2.36,48.86,1.3,AUTO", String.Join("|", File.ReadAllLines(chemin)), "fichier")
+        Egal("2.35,48.85,1.2,PK|2.36,48.86,1.3,AUTO", String.Join("|", File.ReadAllLines(chemin)), "fichier sans la ligne supprimée")
     End Sub
 
     Public Sub VerifierConnexion()
@@ -47,11 +49,17 @@ Public Module TravauxTests
         Using appareil As New Appareil()
             Dim f = Fenetre()
             Fichier("zone.txt", Zone)
+            Cliquer(f.ouvrir_combine)
+            f.numeroZR.Value = 2
+            Fichier("zone2.txt", "5.9,45.5,0.8,CH", "5.91,45.51,1.6,AUTO")
             appareil.Envoyer(f, f.ouvrir_combine, f.envoi)
             Dim g = appareil.Relire()
             Egal("48,85|48,86", Elements(g.latitudelist1), "latitudes")
             Egal("1,2|1,3", Elements(g.distancelist), "distances")
             Egal("CP|AUTO", Elements(g.type_pt), "types")
+            g.numeroZR.Value = 2
+            Egal("45,5|45,51", Elements(g.latitudelist1), "latitudes de la zone 2")
+            Egal("CH|AUTO", Elements(g.type_pt), "types de la zone 2")
         End Using
     End Sub
 
