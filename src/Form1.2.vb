@@ -186,7 +186,7 @@ Partial Public Class form1
 
     ''' <summary>
     ''' Rebuilds every list for the newly selected zone: first the average and distance rows from
-    ''' moyenne_tab and distance_tab, then the coordinate rows from latitude_tab, longitude_tab and
+    ''' moyenne_tab and distance_tab, then the coordinate rows from latitude_tab, longitude_tab,
     ''' distance_gps_tab and type_pt_tab.
     ''' </summary>
     Private Sub numeroZR_ValueChanged(sender As Object, e As EventArgs) Handles numeroZR.ValueChanged
