@@ -106,6 +106,7 @@ Partial Public Class form1
         routes.Routes.Clear()
 
         Dim markers As GMap.NET.WindowsForms.GMapMarker
+        distance = 0
         ' The count comes from point_tot, which this method sets only when a row was actually
         ' removed.
         For i As Integer = 0 To point_tot - 1
@@ -215,10 +216,10 @@ Partial Public Class form1
         num_chang = -1
         num_chang1 = -1
 
-        ' Rows stop at the first zero distance, so if distance_tab(z, 0) is 0 the zone shows none
-        ' and num_chang stays -1. A stored average of 4550 displays as 45.5, and a distance of
-        ' 12500 as 12.5.
-        For i = 0 To num_chang1_tab(numeroZR.Value)
+        ' Rows run up to num_moy_tab and stop at the first zero distance, so if distance_tab(z, 0)
+        ' is 0 the zone shows none and num_chang stays -1. A stored average of 4550 displays as
+        ' 45.5, and a distance of 12500 as 12.5.
+        For i = 0 To num_moy_tab(numeroZR.Value)
 
             If (distance_tab(numeroZR.Value, i) = 0) Then
 
@@ -308,7 +309,7 @@ Partial Public Class form1
                 GroupBox4.Visible = False
             End If
 
-        Catch ex As TimeoutException
+        Catch ex As Exception
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
             SerialPort1.Close()
 
@@ -323,13 +324,14 @@ Partial Public Class form1
     ''' each value, and the echo is compared byte for byte before the next value goes out.
     ''' </summary>
     Private Sub envoi_Click(sender As Object, e As EventArgs) Handles envoi.Click
+        Dim transmis As Boolean = False
 
         GroupBox3.Visible = True
         Label19.Visible = True
         Label19.Text = "ENVOI VERS REGULMASTER"
-        SerialPort1.Open()
 
         Try
+            SerialPort1.Open()
             SerialPort1.Write("env0")
             time = 0
             ' Waits up to 50 s for a reply ending in "ok"; the device must answer "envdonnok" for
@@ -344,7 +346,7 @@ Partial Public Class form1
                 ' "suiv".
                 For j = 1 To 60
 
-                    ProgressBar2.Maximum = num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
 
                     For i = 0 To num_chang1_tab(j)
 
@@ -383,7 +385,7 @@ Partial Public Class form1
                 System.Threading.Thread.Sleep(500)
                 For j = 1 To 60
 
-                    ProgressBar2.Maximum = num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
                     For i = 0 To num_chang1_tab(j)
 
                         Dim intLat As Integer
@@ -440,8 +442,9 @@ Partial Public Class form1
                     SerialPort1.Write("suiv1234")
                     System.Threading.Thread.Sleep(50)
                 Next
-
-
+                transmis = True
+            Else
+                MessageBox.Show("echec.")
             End If
         Catch ex As TimeoutException
             ' A timeout or any other exception closes the port and returns without sending
@@ -457,12 +460,16 @@ Partial Public Class form1
 
         End Try
 ' Reached after both passes complete, after any echo mismatch, and when the handshake reply is not
-' "envdonn". Each of these sends "fini1234", reports the transmission as done and hides the send
-' buttons.
+' "envdonn". Each of these sends "fini1234"; only a completed transfer is reported as done and
+' hides the send buttons.
 finA:
 
         SerialPort1.Write("fini1234")
         GroupBox3.Visible = False
+        If Not transmis Then
+            SerialPort1.Close()
+            Exit Sub
+        End If
         MessageBox.Show("Transmission effectuée")
         SerialPort1.Close()
         envoi.Visible = False
@@ -515,59 +522,59 @@ finA:
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Try
-                Dim objReader As New System.IO.StreamReader(OpenFileDialog1.FileName)
-                latitudelist1.Items.Clear()
-                longitudelist1.Items.Clear()
-                latitudelist2.Items.Clear()
-                longitudelist2.Items.Clear()
-                latitudelist3.Items.Clear()
-                longitudelist3.Items.Clear()
+                Using objReader As New System.IO.StreamReader(OpenFileDialog1.FileName)
+                    latitudelist1.Items.Clear()
+                    longitudelist1.Items.Clear()
+                    latitudelist2.Items.Clear()
+                    longitudelist2.Items.Clear()
+                    latitudelist3.Items.Clear()
+                    longitudelist3.Items.Clear()
 
-                Do
-                    listeline = objReader.ReadLine()
+                    Do
+                        listeline = objReader.ReadLine()
 
-                    If Not listeline Is Nothing Then
+                        If Not listeline Is Nothing Then
 
-                        listelist = listeline.Split(","c)
+                            listelist = listeline.Split(","c)
 
-                        ' Dots become commas so the numbers parse under a decimal-comma culture; a
-                        ' line with fewer than two fields raises an exception, which the Catch
-                        ' reports.
-                        listelist(0) = Replace(listelist(0), ".", ",")
-                        listelist(1) = Replace(listelist(1), ".", ",")
+                            ' Dots become commas so the numbers parse under a decimal-comma culture; a
+                            ' line with fewer than two fields raises an exception, which the Catch
+                            ' reports.
+                            listelist(0) = Replace(listelist(0), ".", ",")
+                            listelist(1) = Replace(listelist(1), ".", ",")
 
-                        latitudelist1.Items.Add(listelist(1))
-                        longitudelist1.Items.Add(listelist(0))
-                        latitudedec.Text = listelist(1)
-                        longitudedec.Text = listelist(0)
+                            latitudelist1.Items.Add(listelist(1))
+                            longitudelist1.Items.Add(listelist(0))
+                            latitudedec.Text = listelist(1)
+                            longitudedec.Text = listelist(0)
 
-                        latitudedeg.Text = Math.Floor(Convert.ToDecimal(latitudedec.Text))
-                        longitudedeg.Text = Math.Floor(Convert.ToDecimal(longitudedec.Text))
-                        latitudeminutedec.Text = (CDbl(latitudedec.Text) - CDbl(latitudedeg.Text)) * 60
-                        longitudeminutedec.Text = (CDbl(longitudedec.Text) - CDbl(longitudedeg.Text)) * 60
-                        latitudeminute.Text = Math.Floor(Convert.ToDecimal(latitudeminutedec.Text))
-                        longitudeminute.Text = Math.Floor(Convert.ToDecimal(longitudeminutedec.Text))
-                        latitudeseconde.Text = (CDbl(latitudeminutedec.Text) - CDbl(latitudeminute.Text)) * 60
-                        longitudeseconde.Text = (CDbl(longitudeminutedec.Text) - CDbl(longitudeminute.Text)) * 60
-                        latitudelist2.Items.Add(latitudedeg.Text + "' " + latitudeminute.Text + "' " + latitudeseconde.Text + "'")
-                        longitudelist2.Items.Add(longitudedeg.Text + "' " + longitudeminute.Text + "' " + longitudeseconde.Text + "'")
-                        latitudelist3.Items.Add(latitudedeg.Text + "' " + latitudeminutedec.Text)
-                        longitudelist3.Items.Add(longitudedeg.Text + "' " + longitudeminutedec.Text)
-                        ' Values are converted with Convert.ToSingle before being stored in the
-                        ' Double arrays.
-                        latitude_tab(numeroZR.Value, i) = Convert.ToSingle(latitudedec.Text)
-                        longitude_tab(numeroZR.Value, i) = Convert.ToSingle(longitudedec.Text)
+                            latitudedeg.Text = Math.Floor(Convert.ToDecimal(latitudedec.Text))
+                            longitudedeg.Text = Math.Floor(Convert.ToDecimal(longitudedec.Text))
+                            latitudeminutedec.Text = (CDbl(latitudedec.Text) - CDbl(latitudedeg.Text)) * 60
+                            longitudeminutedec.Text = (CDbl(longitudedec.Text) - CDbl(longitudedeg.Text)) * 60
+                            latitudeminute.Text = Math.Floor(Convert.ToDecimal(latitudeminutedec.Text))
+                            longitudeminute.Text = Math.Floor(Convert.ToDecimal(longitudeminutedec.Text))
+                            latitudeseconde.Text = (CDbl(latitudeminutedec.Text) - CDbl(latitudeminute.Text)) * 60
+                            longitudeseconde.Text = (CDbl(longitudeminutedec.Text) - CDbl(longitudeminute.Text)) * 60
+                            latitudelist2.Items.Add(latitudedeg.Text + "' " + latitudeminute.Text + "' " + latitudeseconde.Text + "'")
+                            longitudelist2.Items.Add(longitudedeg.Text + "' " + longitudeminute.Text + "' " + longitudeseconde.Text + "'")
+                            latitudelist3.Items.Add(latitudedeg.Text + "' " + latitudeminutedec.Text)
+                            longitudelist3.Items.Add(longitudedeg.Text + "' " + longitudeminutedec.Text)
+                            ' Values are converted with Convert.ToDouble, keeping their full
+                            ' precision in the Double arrays.
+                            latitude_tab(numeroZR.Value, i) = Convert.ToDouble(latitudedec.Text)
+                            longitude_tab(numeroZR.Value, i) = Convert.ToDouble(longitudedec.Text)
 
-                        i = i + 1
+                            i = i + 1
+                        End If
+                    Loop While Not listeline Is Nothing
+
+                    ' i counts the lines read, so the warning appears from 100 lines up.
+                    If (i > 99) Then
+                        MessageBox.Show("Attention vous avez plus de 100 points, reduisez leur nombre!")
                     End If
-                Loop While Not listeline Is Nothing
 
-                ' i counts the lines read, so the warning appears from 100 lines up.
-                If (i > 99) Then
-                    MessageBox.Show("Attention vous avez plus de 100 points, reduisez leur nombre!")
-                End If
-
-                objReader.Close()
+                End Using
 
             Catch ex As Exception
                 MessageBox.Show("echec.")
@@ -603,33 +610,33 @@ finA:
 
         If OpenFileDialog1.ShowDialog() = DialogResult.OK Then
             Try
-                Dim objReader As New System.IO.StreamReader(OpenFileDialog1.FileName)
-                distancelist.Items.Clear()
+                Using objReader As New System.IO.StreamReader(OpenFileDialog1.FileName)
+                    distancelist.Items.Clear()
 
-                Do
-                    listeline = objReader.ReadLine()
+                    Do
+                        listeline = objReader.ReadLine()
 
-                    If Not listeline Is Nothing Then
+                        If Not listeline Is Nothing Then
 
-                        listeline = Replace(listeline, ".", ",")
-                        distancelist.Items.Add(listeline)
-                        distgps.Text = listeline
+                            listeline = Replace(listeline, ".", ",")
+                            distancelist.Items.Add(listeline)
+                            distgps.Text = listeline
 
-                        ' Parsed by Convert.ToSingle under the current culture, then scaled by
-                        ' 1000 and rounded to Long by CLng.
-                        distance_gps_tab(numeroZR.Value, i) = CLng(1000 * Convert.ToSingle(distgps.Text))
+                            ' Parsed by Convert.ToSingle under the current culture, then scaled by
+                            ' 1000 and rounded to Long by CLng.
+                            distance_gps_tab(numeroZR.Value, i) = CLng(1000 * Convert.ToSingle(distgps.Text))
 
-                        i = i + 1
+                            i = i + 1
+                        End If
+                    Loop While Not listeline Is Nothing
+
+                    ' The same 100-line warning as for coordinates; i is again a Byte, so a 256th line
+                    ' overflows and is reported by the Catch.
+                    If (i > 99) Then
+                        MessageBox.Show("Attention vous avez plus de 100 points, envoi distances uniquement!")
                     End If
-                Loop While Not listeline Is Nothing
 
-                ' The same 100-line warning as for coordinates; i is again a Byte, so a 256th line
-                ' overflows and is reported by the Catch.
-                If (i > 99) Then
-                    MessageBox.Show("Attention vous avez plus de 100 points, envoi distances uniquement!")
-                End If
-
-                objReader.Close()
+                End Using
 
             Catch ex As Exception
                 MessageBox.Show("echec.")

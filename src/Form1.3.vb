@@ -165,9 +165,9 @@ Partial Public Class form1
                 MessageBox.Show("echec.")
                 MessageBox.Show(Ex.Message)
             End Try
-            ' This runs even after a parse error, so the count reflects the points added to
-            ' distancelist before the failure.
-            num_chang1 = distancelist.Items.Count - 1
+            ' This runs even after a parse error, so the count reflects the points fully read
+            ' before the failure.
+            num_chang1 = num_point_c - 1
             num_chang1max = num_chang1
             num_chang1_tab(numeroZR.Value) = num_chang1max
 
@@ -257,8 +257,8 @@ Partial Public Class form1
         Label19.Visible = True
         Label19.Text = "RECEPTION DEPUIS REGULMASTER"
 
-        SerialPort1.Open()
         Try
+            SerialPort1.Open()
             SerialPort1.Write("rcp")
 
 
@@ -322,7 +322,11 @@ Partial Public Class form1
                         distance_gps_tab(j, i) = DecodeDistanceGps(distance_gps_brut)
                     Next
                 Next
-
+            Else
+                MessageBox.Show("echec.")
+                SerialPort1.Close()
+                GroupBox3.Visible = False
+                Exit Sub
             End If
         Catch ex As TimeoutException
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
@@ -336,7 +340,7 @@ Partial Public Class form1
             Exit Sub
         End Try
 
-        ' Reached only when no exception occurred. The display is rebuilt from scratch for the
+        ' Reached only after a full read. The display is rebuilt from scratch for the
         ' zone in numeroZR, while the tables keep all 60 zones.
         liste_moy.Items.Clear()
         liste_dist.Items.Clear()
@@ -374,7 +378,7 @@ Partial Public Class form1
         ' Averages are not part of this exchange, so this shows the averages table already in
         ' memory for the zone. Dividing by 100 and 1000 undoes the scaling in Button5_Click, and
         ' the loop stops at the first zero distance.
-        For i = 0 To max_i
+        For i = 0 To num_moy_tab(numeroZR.Value)
             If distance_tab(numeroZR.Value, i) = 0 Then
                 Exit For
             End If
@@ -484,72 +488,72 @@ Partial Public Class form1
 
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             Try
-                Dim sr As StreamReader = New StreamReader(OpenFileDialog1.FileName)
+                Using sr As StreamReader = New StreamReader(OpenFileDialog1.FileName)
 
-                distancelist.Items.Clear()
+                    distancelist.Items.Clear()
 
-                latitudelist1.Items.Clear()
-                longitudelist1.Items.Clear()
+                    latitudelist1.Items.Clear()
+                    longitudelist1.Items.Clear()
 
-                latitudelist2.Items.Clear()
-                longitudelist2.Items.Clear()
+                    latitudelist2.Items.Clear()
+                    longitudelist2.Items.Clear()
 
-                latitudelist3.Items.Clear()
-                longitudelist3.Items.Clear()
+                    latitudelist3.Items.Clear()
+                    longitudelist3.Items.Clear()
 
-                Dim msg As String
-                Do
-                    msg = sr.ReadLine
+                    Dim msg As String
+                    Do
+                        msg = sr.ReadLine
 
 
-                    If msg Is Nothing Then
-                        Exit Do
-                    Else
-                        ' The whole line is taken as the distance. A non-numeric line throws in
-                        ' Convert.ToSingle, and the load ends through the Catch with the points
-                        ' read so far.
-                        msg = Replace(msg, ".", ",")
-                        distancelist.Items.Add(msg)
+                        If msg Is Nothing Then
+                            Exit Do
+                        Else
+                            ' The whole line is taken as the distance. A non-numeric line throws in
+                            ' Convert.ToSingle, and the load ends through the Catch with the points
+                            ' read so far.
+                            msg = Replace(msg, ".", ",")
+                            distancelist.Items.Add(msg)
 
-                        latitudelist1.Items.Add("0")
-                        longitudelist1.Items.Add("0")
+                            latitudelist1.Items.Add("0")
+                            longitudelist1.Items.Add("0")
 
-                        distgps.Text = msg
+                            distgps.Text = msg
 
-                        latitudedec.Text = "0"
-                        longitudedec.Text = "0"
-                        latitudedeg.Text = "0"
-                        longitudedeg.Text = "0"
-                        latitudeminutedec.Text = "0"
-                        longitudeminutedec.Text = "0"
-                        latitudeminute.Text = "0"
-                        longitudeminute.Text = "0"
-                        latitudeseconde.Text = "0"
-                        longitudeseconde.Text = "0"
+                            latitudedec.Text = "0"
+                            longitudedec.Text = "0"
+                            latitudedeg.Text = "0"
+                            longitudedeg.Text = "0"
+                            latitudeminutedec.Text = "0"
+                            longitudeminutedec.Text = "0"
+                            latitudeminute.Text = "0"
+                            longitudeminute.Text = "0"
+                            latitudeseconde.Text = "0"
+                            longitudeseconde.Text = "0"
 
-                        latitudelist2.Items.Add("0")
-                        longitudelist2.Items.Add("0")
+                            latitudelist2.Items.Add("0")
+                            longitudelist2.Items.Add("0")
 
-                        latitudelist3.Items.Add("0")
-                        longitudelist3.Items.Add("0")
+                            latitudelist3.Items.Add("0")
+                            longitudelist3.Items.Add("0")
 
-                        latitude_tab(numeroZR.Value, num_point_nouveau) = 0
-                        longitude_tab(numeroZR.Value, num_point_nouveau) = 0
-                        ' The value is parsed as a Single and then scaled, so "12.5" becomes
-                        ' 12500. A Single holds about seven significant digits.
-                        distance_gps_tab(numeroZR.Value, num_point_nouveau) = 1000 * Convert.ToSingle(distgps.Text)
+                            latitude_tab(numeroZR.Value, num_point_nouveau) = 0
+                            longitude_tab(numeroZR.Value, num_point_nouveau) = 0
+                            ' The value is parsed as a Single and then scaled, so "12.5" becomes
+                            ' 12500. A Single holds about seven significant digits.
+                            distance_gps_tab(numeroZR.Value, num_point_nouveau) = 1000 * Convert.ToSingle(distgps.Text)
 
-                        num_point_nouveau = num_point_nouveau + 1
+                            num_point_nouveau = num_point_nouveau + 1
+                        End If
+                    Loop Until msg Is Nothing
+                    ' Both warnings can appear for the same file once it passes 299 points.
+                    If num_point_nouveau > 254 Then
+                        MessageBox.Show("Attention vous avez plus de 254 points, envoi distances uniquement!")
                     End If
-                Loop Until msg Is Nothing
-                ' Both warnings can appear for the same file once it passes 299 points.
-                If num_point_nouveau > 254 Then
-                    MessageBox.Show("Attention vous avez plus de 254 points, envoi distances uniquement!")
-                End If
-                If num_point_nouveau > 299 Then
-                    MessageBox.Show("Attention vous avez plus de 300 points, reduisez leur nombre!")
-                End If
-                sr.Close()
+                    If num_point_nouveau > 299 Then
+                        MessageBox.Show("Attention vous avez plus de 300 points, reduisez leur nombre!")
+                    End If
+                End Using
             Catch Ex As Exception
                 ' Let the user know what went wrong.
                 MessageBox.Show("echec.")
@@ -570,26 +574,27 @@ Partial Public Class form1
     ''' zone, and "fini" closes the exchange.
     ''' </summary>
     Private Sub envoi_dist_Click(sender As Object, e As EventArgs) Handles envoi_dist.Click
+        Dim transmis As Boolean = False
 
         GroupBox3.Visible = True
         Label19.Visible = True
         Label19.Text = "ENVOI VERS REGULMASTER"
         ProgressBar2.Maximum = 20
 
-        SerialPort1.Open()
         Try
+            SerialPort1.Open()
             SerialPort1.Write("dis")
             time = 0
 
             SerialPort1.ReadTimeout = 50000
             Dim msg = SerialPort1.ReadTo("ok")
-            ' Any other reply skips the transfer loops and goes straight on to the steps at FIN.
+            ' Any other reply skips the transfer loops, shows echec and goes on to the steps at FIN.
             If msg = "envdist" Then
 
                 Threading.Thread.Sleep(1500)
 
                 For j = 1 To 20
-                    ProgressBar2.Maximum = num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_chang1_tab(j), 0)
                     ' The loop runs to num_chang1_tab(j) inclusive, so a zone holding -1 sends no
                     ' points but is still followed by "suiv".
                     For i = 0 To num_chang1_tab(j)
@@ -624,7 +629,9 @@ Partial Public Class form1
                     SerialPort1.Write("suiv")
                     Threading.Thread.Sleep(50)
                 Next
-
+                transmis = True
+            Else
+                MessageBox.Show("echec.")
             End If
         Catch ex As TimeoutException
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
@@ -638,9 +645,14 @@ Partial Public Class form1
 FIN:
         ' Reached after the loops finish, after an echo mismatch, or after an unexpected reply.
         ' Both Catch branches exit before this point, so "fini" is not sent after an exception.
+        ' Only a finished transfer is reported as done and hides the send buttons.
         Threading.Thread.Sleep(1000)
         SerialPort1.Write("fini")
         GroupBox3.Visible = False
+        If Not transmis Then
+            SerialPort1.Close()
+            Exit Sub
+        End If
         MessageBox.Show("Transmission effectuée")
 
         SerialPort1.Close()
@@ -667,43 +679,43 @@ FIN:
 
         If OpenFileDialog1.ShowDialog = DialogResult.OK Then
             Try
-                Dim sr As StreamReader = New StreamReader(OpenFileDialog1.FileName)
+                Using sr As StreamReader = New StreamReader(OpenFileDialog1.FileName)
 
-                liste_moy.Items.Clear()
-                liste_dist.Items.Clear()
-                Dim msg As String
-                Do
-                    msg = sr.ReadLine
-                    If msg Is Nothing Then
-                        Exit Do
-                    Else
-                        ' Field 0 is the distance and field 1 is the average, so "12.5/49.8"
-                        ' stores 12500 and 4980. A line without "/" has no field 1 and throws
-                        ' IndexOutOfRangeException, ending the load through the Catch.
-                        donnees = msg.Split("/"c)
-                        donnees(0) = Replace(donnees(0), ".", ",")
-                        donnees(1) = Replace(donnees(1), ".", ",")
-                        liste_moy.Items.Add(donnees(1))
-                        liste_dist.Items.Add(donnees(0))
-                        moyenne_text.Text = donnees(1)
-                        distance_text.Text = donnees(0)
-                        distance_tab(numeroZR.Value, num_point_nouveau) = 1000 * Convert.ToSingle(distance_text.Text)
-                        moyenne_tab(numeroZR.Value, num_point_nouveau) = 100 * Convert.ToSingle(moyenne_text.Text)
-                        num_point_nouveau = num_point_nouveau + 1
+                    liste_moy.Items.Clear()
+                    liste_dist.Items.Clear()
+                    Dim msg As String
+                    Do
+                        msg = sr.ReadLine
+                        If msg Is Nothing Then
+                            Exit Do
+                        Else
+                            ' Field 0 is the distance and field 1 is the average, so "12.5/49.8"
+                            ' stores 12500 and 4980. A line without "/" has no field 1 and throws
+                            ' IndexOutOfRangeException, ending the load through the Catch.
+                            donnees = msg.Split("/"c)
+                            donnees(0) = Replace(donnees(0), ".", ",")
+                            donnees(1) = Replace(donnees(1), ".", ",")
+                            liste_moy.Items.Add(donnees(1))
+                            liste_dist.Items.Add(donnees(0))
+                            moyenne_text.Text = donnees(1)
+                            distance_text.Text = donnees(0)
+                            distance_tab(numeroZR.Value, num_point_nouveau) = 1000 * Convert.ToSingle(distance_text.Text)
+                            moyenne_tab(numeroZR.Value, num_point_nouveau) = 100 * Convert.ToSingle(moyenne_text.Text)
+                            num_point_nouveau = num_point_nouveau + 1
+                        End If
+                    Loop Until msg Is Nothing
+                    ' Entries from the last line read up to index 69 are zeroed, so the zero-distance
+                    ' stop in lire_Click finds the end of the list. With 70 or more lines this loop
+                    ' does not run.
+                    For i = num_point_nouveau To 69
+                        distance_tab(numeroZR.Value, i) = 0
+                        moyenne_tab(numeroZR.Value, i) = 0
+                    Next
+                    If num_point_nouveau > 69 Then
+                        MessageBox.Show("Attention vous avez atteint la limite de 70 moyennes recharger le fichier avec moins de moyennes")
                     End If
-                Loop Until msg Is Nothing
-                ' Entries from the last line read up to index 69 are zeroed, so the zero-distance
-                ' stop in lire_Click finds the end of the list. With 70 or more lines this loop
-                ' does not run.
-                For i = num_point_nouveau To 69
-                    distance_tab(numeroZR.Value, i) = 0
-                    moyenne_tab(numeroZR.Value, i) = 0
-                Next
-                If num_point_nouveau > 69 Then
-                    MessageBox.Show("Attention vous avez atteint la limite de 70 moyennes recharger le fichier avec moins de moyennes")
-                End If
 
-                sr.Close()
+                End Using
             Catch Ex As Exception
                 ' Let the user know what went wrong.
                 MessageBox.Show("echec.")
@@ -713,7 +725,7 @@ FIN:
             ' added before any error.
             num_chang1 = liste_dist.Items.Count - 1
             num_chang1max = num_chang1
-            num_chang1_tab(numeroZR.Value) = num_chang1max
+            num_moy_tab(numeroZR.Value) = num_chang1max
             Label27.Text = num_chang1 + 1
         End If
     End Sub

@@ -4,7 +4,7 @@
 ' latitude_tab, longitude_tab, distance_gps_tab and type_pt_tab. fichiercst_Click fills these
 ' arrays and num_chang1_tab, and Button7_Click reads them back to draw the route. envoi_moy_Click
 ' sends distance_tab and moyenne_tab for zones 1 to 60, using the per-zone counts in
-' num_chang1_tab. open_firmware_Click must run before envoi_firmware_Click, because it fills
+' num_moy_tab. open_firmware_Click must run before envoi_firmware_Click, because it fills
 ' envoi_octets and longueur_envoi_octet, which the send loop consumes.
 Imports System.Math
 Imports System.Threading
@@ -26,19 +26,16 @@ Partial Public Class form1
     ''' </summary>
     Private Sub envoi_moy_Click(sender As Object, e As EventArgs) Handles envoi_moy.Click
         Dim valeur As Byte
+        Dim transmis As Boolean = False
 
 
         GroupBox3.Visible = True
         Label19.Visible = True
         Label19.Text = "ENVOI VERS REGULMASTER"
 
-        ' The port is opened outside the Try, so only a TimeoutException raised after the open
-        ' reaches the handler below.
-        SerialPort1.Open()
-
-
         Try
 
+            SerialPort1.Open()
             SerialPort1.Write("moy")
 
             time = 0
@@ -48,7 +45,7 @@ Partial Public Class form1
             ' 50000 ms before throwing TimeoutException.
             str_connexion = SerialPort1.ReadTo("ok")
 
-            ' Any other reply skips both tables and falls straight through to label 9.
+            ' Any other reply skips both tables, shows echec and falls through to label 9.
             If str_connexion = "envmoyd" Then
 
 
@@ -56,10 +53,10 @@ Partial Public Class form1
 
                 j = 1
 
-                ' Zones run from 1 to 60. Entry 0 of num_chang1_tab is never sent.
+                ' Zones run from 1 to 60. Entry 0 of num_moy_tab is never sent.
                 For j = 1 To 60
-                    ProgressBar2.Maximum = num_chang1_tab(j)
-                    For i = 0 To num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_moy_tab(j), 0)
+                    For i = 0 To num_moy_tab(j)
                         ProgressBar1.Value = j
                         ProgressBar2.Value = i
 
@@ -99,8 +96,8 @@ Partial Public Class form1
                 SerialPort1.Write("moye")
                 Threading.Thread.Sleep(500)
                 For j = 1 To 60
-                    ProgressBar2.Maximum = num_chang1_tab(j)
-                    For i = 0 To num_chang1_tab(j)
+                    ProgressBar2.Maximum = Math.Max(num_moy_tab(j), 0)
+                    For i = 0 To num_moy_tab(j)
                         ProgressBar1.Value = j
                         ProgressBar2.Value = i
 
@@ -127,31 +124,40 @@ Partial Public Class form1
                     SerialPort1.Write("suiv")
                     Threading.Thread.Sleep(50)
                 Next
-
+                transmis = True
+            Else
+                MessageBox.Show("echec.")
             End If
 
 
         Catch ex As TimeoutException
             MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
-            ' After this Close, IsOpen is false, so the code at label 9 skips "fini1234" but still
-            ' runs the rest.
+            ' After this Close, IsOpen is false, so the code at label 9 skips "fini1234".
+            SerialPort1.Close()
+        Catch ex As Exception
+            MessageBox.Show("Erreur d'envoi : " + ex.Message)
             SerialPort1.Close()
         End Try
 
 9:
 
         ' "fini1234" is written only while the port is still open, that is, after a finished or
-        ' aborted transfer but not after a timeout.
+        ' aborted transfer but not after a timeout or an error.
         If SerialPort1.IsOpen Then
             SerialPort1.Write("fini1234")
         End If
 
 
         GroupBox3.Visible = False
+        ' Only a finished transfer is reported as done and hides the send buttons.
+        If Not transmis Then
+            SerialPort1.Close()
+            Exit Sub
+        End If
         MessageBox.Show("Transmission effectuée")
         SerialPort1.Close()
 
-        ' Whatever the outcome, the send buttons are hidden and GroupBox4 is shown.
+        ' The send buttons are hidden and GroupBox4 is shown.
         envoi.Visible = False
         envoi_dist.Visible = False
         envoi_moy.Visible = False
@@ -190,120 +196,119 @@ Partial Public Class form1
             Try
 
 
-                Dim MyRead As New IO.StreamReader(OpenFileDialog1.FileName)
+                Using MyRead As New IO.StreamReader(OpenFileDialog1.FileName)
 
-                latitudelist1.Items().Clear()
-                longitudelist1.Items().Clear()
-                latitudelist2.Items().Clear()
-                longitudelist2.Items().Clear()
-                latitudelist3.Items().Clear()
-                longitudelist3.Items().Clear()
-                distancelist.Items.Clear()
+                    latitudelist1.Items().Clear()
+                    longitudelist1.Items().Clear()
+                    latitudelist2.Items().Clear()
+                    longitudelist2.Items().Clear()
+                    latitudelist3.Items().Clear()
+                    longitudelist3.Items().Clear()
+                    distancelist.Items.Clear()
 
-                num_point.Items.Clear()
+                    num_point.Items.Clear()
 
-                Dim b As Integer = 0
-                Dim ligne As String
+                    Dim b As Integer = 0
+                    Dim ligne As String
 
-                ' Clears the first 300 slots of the current zone. Nothing assigned to a numeric
-                ' element gives 0.
-                For b = 0 To ((300) - 1)
-                    latitude_tab(numeroZR.Value, b) = Nothing
-                    longitude_tab(numeroZR.Value, b) = Nothing
-                    distance_gps_tab(numeroZR.Value, b) = Nothing
-                Next
-
-
-                ' This pass only counts lines. j is used later to work out the step.
-                While (Not MyRead.EndOfStream)
-                    MyRead.ReadLine() 'on lit une ligne de notre fichier
-                    j = j + 1
-                End While
-
-                ' Rewinds the stream so the second pass starts again at the first line.
-                MyRead.BaseStream.Seek(0, IO.SeekOrigin.Begin)    ' Back to the top 
-                l = Ceiling(j / 256)
-
-                Do
-                    ligne = MyRead.ReadLine()
-                    If ligne IsNot Nothing Then
+                    ' Clears the first 300 slots of the current zone. Nothing assigned to a numeric
+                    ' element gives 0.
+                    For b = 0 To ((300) - 1)
+                        latitude_tab(numeroZR.Value, b) = Nothing
+                        longitude_tab(numeroZR.Value, b) = Nothing
+                        distance_gps_tab(numeroZR.Value, b) = Nothing
+                    Next
 
 
-                        elem = ligne.Split(";"c)
-                        ' Dots become commas because the later conversions parse with the current
-                        ' culture. A line with fewer than four fields throws here and ends the
-                        ' load in the Catch below.
-                        elem(0) = Replace(elem(0), ".", ",")
-                        elem(1) = Replace(elem(1), ".", ",")
-                        elem(2) = Replace(elem(2), ".", ",")
-                        elem(3) = Replace(elem(3), ".", ",")
-                        ' elem(1) is a string, so it is converted implicitly for the comparison
-                        ' with the dist_minimale value.
-                        If (elem(1) < Convert.ToDecimal(dist_minimale.Text)) Then
-                            y = y + 1
-                            k = j - y
-                            ' Example: 600 lines with one dropped gives y = 1, k = 599 and l =
-                            ' Ceiling(599 / 256) = 3, so the lines with m = 0, 3, 6 and so on are
-                            ' kept, about 200 points.
-                            l = Ceiling(k / 256)
-                            n = Round(255 - k / l)
-                            Continue Do
+                    ' This pass only counts lines. j is used later to work out the step.
+                    While (Not MyRead.EndOfStream)
+                        MyRead.ReadLine() 'on lit une ligne de notre fichier
+                        j = j + 1
+                    End While
+
+                    ' Rewinds the stream so the second pass starts again at the first line.
+                    MyRead.BaseStream.Seek(0, IO.SeekOrigin.Begin)    ' Back to the top 
+                    l = Ceiling(j / 256)
+
+                    Do
+                        ligne = MyRead.ReadLine()
+                        If ligne IsNot Nothing Then
+
+
+                            elem = ligne.Split(";"c)
+                            ' Dots become commas because the later conversions parse with the current
+                            ' culture. A line with fewer than four fields throws here and ends the
+                            ' load in the Catch below.
+                            elem(0) = Replace(elem(0), ".", ",")
+                            elem(1) = Replace(elem(1), ".", ",")
+                            elem(2) = Replace(elem(2), ".", ",")
+                            elem(3) = Replace(elem(3), ".", ",")
+                            ' elem(1) is a string, so it is converted implicitly for the comparison
+                            ' with the dist_minimale value.
+                            If (elem(1) < Convert.ToDecimal(dist_minimale.Text)) Then
+                                y = y + 1
+                                k = j - y
+                                ' Example: 600 lines with one dropped gives y = 1, k = 599 and l =
+                                ' Ceiling(599 / 256) = 3, so the lines with m = 0, 3, 6 and so on are
+                                ' kept, about 200 points.
+                                l = Ceiling(k / 256)
+                                n = Round(255 - k / l)
+                                Continue Do
+                            End If
+
+                            ' m counts every line that passed the distance filter, kept or not. The
+                            ' step applies to that count.
+                            If (m Mod l = 0) Then
+                                i = i + 1
+                                num_point.Items.Add(i + 1)
+                                Me.latitudelist1.Items.Add(elem(2))
+                                Me.longitudelist1.Items.Add(elem(3))
+                                ' The distance shown in the list is the file value divided by 1000.
+                                Me.distancelist.Items.Add(elem(1) / 1000)
+
+                                latitudedec.Text = elem(2)
+                                longitudedec.Text = elem(3)
+                                distgps.Text = elem(1)
+
+                                ' The text boxes hold the intermediate values. Example: 45.755 gives
+                                ' 45 degrees, 45.3 decimal minutes, 45 minutes and 18 seconds. Floor
+                                ' rounds negatives down, so -1.5 gives -2 degrees and 30 minutes.
+                                latitudedeg.Text = Floor(Convert.ToDecimal(latitudedec.Text))
+                                longitudedeg.Text = Floor(Convert.ToDecimal(longitudedec.Text))
+                                latitudeminutedec.Text = (CDbl(latitudedec.Text) - CDbl(latitudedeg.Text)) * 60
+                                longitudeminutedec.Text = (CDbl(longitudedec.Text) - CDbl(longitudedeg.Text)) * 60
+
+                                latitudeminute.Text = Floor(Convert.ToDecimal(latitudeminutedec.Text))
+                                longitudeminute.Text = Floor(Convert.ToDecimal(longitudeminutedec.Text))
+                                latitudeseconde.Text = (CDbl(latitudeminutedec.Text) - CDbl(latitudeminute.Text)) * 60
+                                longitudeseconde.Text = (CDbl(longitudeminutedec.Text) - CDbl(longitudeminute.Text)) * 60
+
+
+                                ' List 2 shows degrees, minutes and seconds; list 3 shows degrees and
+                                ' decimal minutes.
+                                Me.latitudelist2.Items.Add(latitudedeg.Text + "' " + latitudeminute.Text + "' " + latitudeseconde.Text + "'")
+                                Me.longitudelist2.Items.Add(longitudedeg.Text + "' " + longitudeminute.Text + "' " + longitudeseconde.Text + "'")
+
+                                Me.latitudelist3.Items.Add(latitudedeg.Text + "' " + latitudeminutedec.Text)
+                                Me.longitudelist3.Items.Add(longitudedeg.Text + "' " + longitudeminutedec.Text)
+
+                                ' Convert.ToDouble keeps the stored coordinates at Double precision.
+                                latitude_tab(numeroZR.Value, i) = Convert.ToDouble(latitudedec.Text)
+                                longitude_tab(numeroZR.Value, i) = Convert.ToDouble(longitudedec.Text)
+                                distance_gps_tab(numeroZR.Value, i) = Convert.ToSingle(distgps.Text)
+                            End If
+
+                            m = m + 1
+
                         End If
+                    Loop Until ligne Is Nothing
 
-                        ' m counts every line that passed the distance filter, kept or not. The
-                        ' step applies to that count.
-                        If (m Mod l = 0) Then
-                            i = i + 1
-                            num_point.Items.Add(i + 1)
-                            Me.latitudelist1.Items.Add(elem(2))
-                            Me.longitudelist1.Items.Add(elem(3))
-                            ' The distance shown in the list is the file value divided by 1000.
-                            Me.distancelist.Items.Add(elem(1) / 1000)
-
-                            latitudedec.Text = elem(2)
-                            longitudedec.Text = elem(3)
-                            distgps.Text = elem(1)
-
-                            ' The text boxes hold the intermediate values. Example: 45.755 gives
-                            ' 45 degrees, 45.3 decimal minutes, 45 minutes and 18 seconds. Floor
-                            ' rounds negatives down, so -1.5 gives -2 degrees and 30 minutes.
-                            latitudedeg.Text = Floor(Convert.ToDecimal(latitudedec.Text))
-                            longitudedeg.Text = Floor(Convert.ToDecimal(longitudedec.Text))
-                            latitudeminutedec.Text = (CDbl(latitudedec.Text) - CDbl(latitudedeg.Text)) * 60
-                            longitudeminutedec.Text = (CDbl(longitudedec.Text) - CDbl(longitudedeg.Text)) * 60
-
-                            latitudeminute.Text = Floor(Convert.ToDecimal(latitudeminutedec.Text))
-                            longitudeminute.Text = Floor(Convert.ToDecimal(longitudeminutedec.Text))
-                            latitudeseconde.Text = (CDbl(latitudeminutedec.Text) - CDbl(latitudeminute.Text)) * 60
-                            longitudeseconde.Text = (CDbl(longitudeminutedec.Text) - CDbl(longitudeminute.Text)) * 60
-
-
-                            ' List 2 shows degrees, minutes and seconds; list 3 shows degrees and
-                            ' decimal minutes.
-                            Me.latitudelist2.Items.Add(latitudedeg.Text + "' " + latitudeminute.Text + "' " + latitudeseconde.Text + "'")
-                            Me.longitudelist2.Items.Add(longitudedeg.Text + "' " + longitudeminute.Text + "' " + longitudeseconde.Text + "'")
-
-                            Me.latitudelist3.Items.Add(latitudedeg.Text + "' " + latitudeminutedec.Text)
-                            Me.longitudelist3.Items.Add(longitudedeg.Text + "' " + longitudeminutedec.Text)
-
-                            ' Convert.ToSingle limits the stored coordinates to Single precision,
-                            ' even though the arrays are Double.
-                            latitude_tab(numeroZR.Value, i) = Convert.ToSingle(latitudedec.Text)
-                            longitude_tab(numeroZR.Value, i) = Convert.ToSingle(longitudedec.Text)
-                            distance_gps_tab(numeroZR.Value, i) = Convert.ToSingle(distgps.Text)
-                        End If
-
-                        m = m + 1
-
+                    ' i is the last index, so this warns when more than 256 points were kept.
+                    If i > 255 Then
+                        MessageBox.Show("Attention vous avez plus de 255 points, envoi distances uniquement!")
                     End If
-                Loop Until ligne Is Nothing
 
-                ' i is the last index, so this warns when more than 256 points were kept.
-                If i > 255 Then
-                    MessageBox.Show("Attention vous avez plus de 255 points, envoi distances uniquement!")
-                End If
-
-                MyRead.Close()
+                End Using
 
             Catch ex As Exception
                 MessageBox.Show("echec.")
@@ -388,6 +393,7 @@ Partial Public Class form1
         markersOverlay.Markers.Clear()
         routes.Routes.Clear()
         carte2.Overlays.Clear()
+        distance = 0
 
 
         ' point_tot comes from the last load, so it may not match the zone currently shown in
@@ -482,54 +488,54 @@ Partial Public Class form1
         If OpenFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             Try
 
-                Dim MyRead As New IO.StreamReader(OpenFileDialog1.FileName)
+                Using MyRead As New IO.StreamReader(OpenFileDialog1.FileName)
 
-                ligne = MyRead.ReadLine()
+                    ligne = MyRead.ReadLine()
 
-                If ligne IsNot Nothing Then
+                    If ligne IsNot Nothing Then
 
-                    Dim result4 = Enumerable.Range(0, ligne.Length \ 2).[Select](Function(x) Convert.ToString(ligne.Substring(x * 2, 2)))
+                        Dim result4 = Enumerable.Range(0, ligne.Length \ 2).[Select](Function(x) Convert.ToString(ligne.Substring(x * 2, 2)))
 
-                    longueur_envoi_octet = (ligne.Length / 2) - 1
+                        longueur_envoi_octet = (ligne.Length / 2) - 1
 
-                    Dim elem(ligne.Length) As String
+                        Dim elem(ligne.Length) As String
 
-                    Dim envoi_string(longueur_envoi_octet) As Byte
+                        Dim envoi_string(longueur_envoi_octet) As Byte
 
-                    ReDim envoi_octets(longueur_envoi_octet)
-
-
-                    Label13.Text = longueur_envoi_octet
-
-                    For i = 0 To ligne.Length - 1 Step 2
-                        ' i is always even here, so i / 2 is a whole index.
-                        elem(i / 2) = ligne(i) & ligne(i + 1)
-                    Next
-
-                    For i = 0 To longueur_envoi_octet
-                        ' Parses each pair as base 16. A non-hex pair throws FormatException,
-                        ' which the Catch below reports.
-                        envoi_octets(i) = Convert.ToByte(elem(i), 16)
-                    Next
-
-                    ' envoi_octets is already complete before this display loop. A shorter file
-                    ' that throws here still leaves the bytes ready to send.
-                    For i = 0 To 2000
-                        longitudelist1.Items.Add(elem(i))
-                        num_point.Items.Add(envoi_octets(i))
-                    Next
-
-                    ' Lists the last five bytes of the file.
-                    longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 4))
-                    longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 3))
-                    longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 2))
-                    longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 1))
-                    longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet))
+                        ReDim envoi_octets(longueur_envoi_octet)
 
 
-                End If
+                        Label13.Text = longueur_envoi_octet
 
-                MyRead.Close()
+                        For i = 0 To ligne.Length - 1 Step 2
+                            ' i is always even here, so i / 2 is a whole index.
+                            elem(i / 2) = ligne(i) & ligne(i + 1)
+                        Next
+
+                        For i = 0 To longueur_envoi_octet
+                            ' Parses each pair as base 16. A non-hex pair throws FormatException,
+                            ' which the Catch below reports.
+                            envoi_octets(i) = Convert.ToByte(elem(i), 16)
+                        Next
+
+                        ' envoi_octets is already complete before this display loop, which lists
+                        ' at most the first 2001 bytes.
+                        For i = 0 To Math.Min(2000, longueur_envoi_octet)
+                            longitudelist1.Items.Add(elem(i))
+                            num_point.Items.Add(envoi_octets(i))
+                        Next
+
+                        ' Lists the last five bytes of the file.
+                        longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 4))
+                        longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 3))
+                        longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 2))
+                        longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet - 1))
+                        longitudelist1.Items.Add(envoi_octets(longueur_envoi_octet))
+
+
+                    End If
+
+                End Using
 
             Catch ex As Exception
                 MessageBox.Show("echec.")
@@ -556,7 +562,12 @@ Partial Public Class form1
         Else
             SerialPort1.PortName = Me.com.Text
         End If
-        SerialPort1.Open()
+        Try
+            SerialPort1.Open()
+        Catch ex As Exception
+            MessageBox.Show("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
+            Exit Sub
+        End Try
         SerialPort1.ReadTimeout = 5000
 
 
@@ -590,7 +601,7 @@ Partial Public Class form1
         ' The bar's maximum is the last index, matching the i values shown.
         ProgressBar3.Maximum = longueur_envoi_octet
 
-        For i = 0 To longueur_envoi_octet - 1
+        For i = 0 To longueur_envoi_octet
             pts_tot.Text = i
             ProgressBar3.Value = i
             valeur = 0
@@ -605,6 +616,7 @@ Partial Public Class form1
                     MessageBox.Show("echec1. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
                     MessageBox.Show(ex.Message)
                     SerialPort1.Close()
+                    Exit Sub
                 End Try
             End While
 
@@ -614,6 +626,8 @@ Partial Public Class form1
                 SerialPort1.Write(envoi_octets, i, 1)
 
             End If
+            ' An odd-sized file ends here, after its last byte.
+            If i = longueur_envoi_octet Then Exit For
 
             valeur = 0
 
@@ -624,6 +638,7 @@ Partial Public Class form1
                     MessageBox.Show("echec2. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC")
                     MessageBox.Show(ex.Message)
                     SerialPort1.Close()
+                    Exit Sub
                 End Try
             End While
 

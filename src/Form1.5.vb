@@ -199,8 +199,8 @@ Partial Public Class form1
             Dim retour As String
             Dim IEEE_Confort As String
             Dim hexa As String
-            ' Upper bound 4 gives five elements; only indices 0 to 3 are set, so the last stays 0.
-            Dim IEEE_Table As Byte() = New Byte(4) {}
+            ' Upper bound 3 gives the four elements of the layout.
+            Dim IEEE_Table As Byte() = New Byte(3) {}
             Dim msb As String
             Dim lsb As String
             Dim ex As String

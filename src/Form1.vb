@@ -38,8 +38,10 @@ Partial Public Class form1
     ''' </summary>
     Dim modif1 As Byte = 0
 
-    'tableau contenant le nombre de moyennes par ligne (de 0 à 60 lignes)
+    'tableau contenant le dernier indice de point par ligne (de 0 à 60 lignes)
     Dim num_chang1_tab(60) As Integer
+    'tableau contenant le dernier indice de moyenne par ligne (de 0 à 60 lignes)
+    Dim num_moy_tab(60) As Integer
     'tableau 2d contenant les moyennes
     Dim moyenne_tab(61, 70) As Single
     'tableau 2d contenant les distances

@@ -103,6 +103,7 @@ Module Banc
         Implements IDisposable
         Public ReadOnly Port As String = Path.Combine(Dossier, "com" & Guid.NewGuid().ToString("N"))
         ReadOnly socat, stub As Process
+        Dim faux As IO.Ports.SerialPort
 
         Sub New(Optional avecStub As Boolean = True, Optional bootloader As Boolean = False)
             Dim cote = Port & "-appareil"
@@ -144,12 +145,24 @@ Module Banc
             Return g
         End Function
 
+        ''' <summary>Without stand-in: answers the program's first command as a faulty device would.</summary>
+        Sub Repondre(reponse As String)
+            faux = New IO.Ports.SerialPort(Port & "-appareil")
+            faux.Open()
+            Dim t As New Threading.Thread(Sub()
+                                              faux.ReadByte()
+                                              faux.Write(reponse)
+                                          End Sub) With {.IsBackground = True}
+            t.Start()
+        End Sub
+
         ''' <summary>The firmware image the stand-in printed once its boot loader finished.</summary>
         Function Firmware() As String
             Return stub.StandardOutput.ReadLine()
         End Function
 
         Sub Dispose() Implements IDisposable.Dispose
+            If faux IsNot Nothing Then faux.Close()
             For Each p In {stub, socat}
                 If p IsNot Nothing AndAlso Not p.HasExited Then p.Kill()
             Next

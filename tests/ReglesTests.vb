@@ -27,6 +27,11 @@ Public Module ReglesTests
         f.envoi_firmware.Visible = True
         Verifier(Cliquer(f.envoi_firmware)(0).StartsWith("Veuillez choisir un port."), "message")
         Verifier(Not f.SerialPort1.IsOpen, "port ouvert")
+        ' A chosen port that is missing fails to connect, without an unhandled error.
+        Dim absent = IO.Path.Combine(Dossier, "absent")
+        f.com.Items.Add(absent)
+        f.com.SelectedItem = absent
+        Egal("echec. choisissez le port adapté à l'adaptateur usb et connectez le REGULMASTER II au PC", String.Join("|", Cliquer(f.connect)), "connexion")
     End Sub
 
     Public Sub AppareilMuet()
@@ -34,6 +39,14 @@ Public Module ReglesTests
             Dim f = Fenetre()
             Verifier(Not appareil.Connecter(f), "connecté sans appareil")
             Verifier(Not f.SerialPort1.IsOpen, "port ouvert")
+            ' A firmware transfer stops at the first byte the device does not ask for.
+            Fichier("firmware.hex", "000102030405")
+            f.open_firmware.Visible = True
+            f.envoi_firmware.Visible = True
+            Cliquer(f.open_firmware)
+            Dim messages = Cliquer(f.envoi_firmware)
+            Verifier(messages(0).StartsWith("echec1.") And Not messages.Contains("transmission ok"), String.Join("|", messages))
+            Verifier(Not f.SerialPort1.IsOpen, "port ouvert après le firmware")
         End Using
     End Sub
 End Module

@@ -43,6 +43,19 @@ Public Module TravauxTests
             Egal("Transmission effectuée", appareil.Envoyer(f, f.ouvrir_combine, f.envoi), "messages")
             Verifier(Not f.envoi.Visible, "le bouton d'envoi reste visible")
         End Using
+        ' A refused handshake or a wrong echo is told as a failure, and the send button stays.
+        For Each cas In {({"nonok", "echec."}), ({"envdonnokXXXX", "echec à la distance 0"})}
+            Using appareil As New Appareil(avecStub:=False)
+                Dim f = Fenetre()
+                Fichier("zone.txt", Zone)
+                Cliquer(f.ouvrir_combine)
+                appareil.Repondre(cas(0))
+                f.SerialPort1.PortName = appareil.Port
+                f.envoi.Visible = True
+                Egal(cas(1), String.Join("|", Cliquer(f.envoi)), "messages après " & cas(0))
+                Verifier(f.envoi.Visible, "bouton d'envoi caché après " & cas(0))
+            End Using
+        Next
     End Sub
 
     Public Sub RelireZones()
@@ -77,9 +90,16 @@ Public Module TravauxTests
     Public Sub EnvoyerMoyennes()
         Using appareil As New Appareil()
             Dim f = Fenetre()
-            Fichier("moyennes.txt", "12.5/49.8", "20/50")
+            Fichier("zone.txt", Zone)
+            Cliquer(f.ouvrir_combine)
+            Fichier("moyennes.txt", "12.5/49.8", "20/50", "30/60")
             Egal("Transmission effectuée", appareil.Envoyer(f, f.Button5, f.envoi_moy), "messages")
-            Egal("12,5|20", Elements(f.liste_dist), "distances")
+            Egal("12,5|20|30", Elements(f.liste_dist), "distances")
+            ' The averages keep their own count beside the zone's points.
+            f.numeroZR.Value = 2
+            f.numeroZR.Value = 1
+            Egal("48,85|48,86", Elements(f.latitudelist1), "points de la zone")
+            Egal("49,8|50|60", Elements(f.liste_moy), "moyennes de la zone")
         End Using
     End Sub
 
