@@ -57,8 +57,7 @@ Partial Public Class form1
                     Else
                         longueurMin -= 1
                     End If
-                    ' Same as g += 1; the Max result is discarded.
-                    Math.Max(System.Threading.Interlocked.Increment(g), g - 1)
+                    g += 1
                 Loop
             End If
             Return dclBin
@@ -70,7 +69,7 @@ Partial Public Class form1
         ''' digit. For "11010": padded to "00011010", the groups give "1" and "A", so "1A".
         ''' </summary>
         Public Shared Function convBinHex(ByVal binar As String) As String
-            Dim Binar__1 As String = ""
+            Dim hexa As String = ""
             Dim [decimal] As Integer
             Dim length As Integer = binar.Length
             Dim newa As Integer
@@ -80,7 +79,7 @@ Partial Public Class form1
                 Dim i As Integer = 1
                 Do While i <= 4 - dif
                     binar = "0" & binar
-                    Math.Max(System.Threading.Interlocked.Increment(i), i - 1)
+                    i += 1
                 Loop
             End If
             ' Uses the unpadded length, so (length + 3) \ 4 rounds up to the padded group count;
@@ -92,37 +91,29 @@ Partial Public Class form1
             End If
             Dim k As Integer = 1
             While k <= longBoucle
-                Dim nb4bits As String = ""
                 ' newa starts at 0 and advances by 4 to the start of each group.
-                nb4bits += binar.Substring(newa, 4)
+                Dim nb4bits As String = binar.Substring(newa, 4)
                 newa += 4
                 [decimal] = decimal_binaire.convBinDec(nb4bits)
                 Select Case [decimal]
                     Case 10
-                        Binar__1 = Binar__1 & "A"
-                        Exit Select
+                        hexa = hexa & "A"
                     Case 11
-                        Binar__1 = Binar__1 & "B"
-                        Exit Select
+                        hexa = hexa & "B"
                     Case 12
-                        Binar__1 = Binar__1 & "C"
-                        Exit Select
+                        hexa = hexa & "C"
                     Case 13
-                        Binar__1 = Binar__1 & "D"
-                        Exit Select
+                        hexa = hexa & "D"
                     Case 14
-                        Binar__1 = Binar__1 & "E"
-                        Exit Select
+                        hexa = hexa & "E"
                     Case 15
-                        Binar__1 = Binar__1 & "F"
-                        Exit Select
+                        hexa = hexa & "F"
                     Case Else
-                        Binar__1 = Binar__1 & [decimal]
-                        Exit Select
+                        hexa = hexa & [decimal]
                 End Select
-                Math.Max(System.Threading.Interlocked.Increment(k), k - 1)
+                k += 1
             End While
-            Return Binar__1
+            Return hexa
         End Function
         ''' <summary>
         ''' Expands each hex character into exactly four bits, so "1A" gives "00011010". Only
@@ -137,22 +128,21 @@ Partial Public Class form1
             Dim i As Integer = 0
             Do While i < length
                 boucle = Convert.ToString(Hex(i))
-                temp = ""
                 Select Case boucle
                     Case "A"
-                        temp = temp & decimal_binaire.convDecBin(10)
+                        temp = decimal_binaire.convDecBin(10)
                     Case "B"
-                        temp = temp & decimal_binaire.convDecBin(11)
+                        temp = decimal_binaire.convDecBin(11)
                     Case "C"
-                        temp = temp & decimal_binaire.convDecBin(12)
+                        temp = decimal_binaire.convDecBin(12)
                     Case "D"
-                        temp = temp & decimal_binaire.convDecBin(13)
+                        temp = decimal_binaire.convDecBin(13)
                     Case "E"
-                        temp = temp & decimal_binaire.convDecBin(14)
+                        temp = decimal_binaire.convDecBin(14)
                     Case "F"
-                        temp = temp & decimal_binaire.convDecBin(15)
+                        temp = decimal_binaire.convDecBin(15)
                     Case Else
-                        temp = temp & decimal_binaire.convDecBin(Convert.ToInt32(boucle))
+                        temp = decimal_binaire.convDecBin(Convert.ToInt32(boucle))
                 End Select
                 ' convDecBin returns no leading zeros (5 gives "101"), so this padding keeps every
                 ' digit at four bits.
@@ -160,14 +150,11 @@ Partial Public Class form1
                     Dim a As Integer = temp.Length
                     Do While a < 4
                         temp = "0" & temp
-                        Math.Max(System.Threading.Interlocked.Increment(a), a - 1)
+                        a += 1
                     Loop
                 End If
-                If temp Is Nothing Then
-                    temp = ""
-                End If
                 binaire_ = binaire_ & temp
-                Math.Max(System.Threading.Interlocked.Increment(i), i - 1)
+                i += 1
             Loop
             Return binaire_
         End Function
@@ -176,8 +163,8 @@ Partial Public Class form1
         ''' <summary>
         ''' Decimal to bits to hex: 26 gives "11010", then "1A".
         ''' </summary>
-        Public Shared Function convDecHex(ByVal [dec] As Integer) As String
-            Return binaire_hexadecimal.convBinHex(decimal_binaire.convDecBin([dec]))
+        Public Shared Function convDecHex(ByVal dec As Integer) As String
+            Return binaire_hexadecimal.convBinHex(decimal_binaire.convDecBin(dec))
         End Function
         ''' <summary>
         ''' Reverses convDecHex through the bit string: "1A" gives "00011010", then 26.
@@ -195,16 +182,15 @@ Partial Public Class form1
         ''' 127.
         ''' </summary>
         Public Shared Function IeeeToMicrochipByte(ByVal IEEE As Single) As Byte()
-            Dim temp As String
             Dim retour As String
             Dim IEEE_Confort As String
-            Dim hexa As String
+            Dim bits As String
             ' Upper bound 3 gives the four elements of the layout.
             Dim IEEE_Table As Byte() = New Byte(3) {}
-            Dim msb As String
-            Dim lsb As String
-            Dim ex As String
-            Dim nb_ex As String
+            Dim octet1 As String
+            Dim octet2 As String
+            Dim octet3 As String
+            Dim octet4 As String
             Dim nb1 As Integer
             Dim nb2 As Integer
             Dim nb3 As Integer
@@ -218,75 +204,74 @@ Partial Public Class form1
             ' Of the 32 characters, 0 to 15 are the two low mantissa bytes, 16 is the exponent's
             ' lowest bit, 17 to 23 the top mantissa bits, 24 the sign and 25 to 31 the upper
             ' exponent bits.
-            hexa = binaire_hexadecimal.convHexBin(retour)
+            bits = binaire_hexadecimal.convHexBin(retour)
             For i As Integer = 0 To 15 Step 1
-                IEEE_Confort = IEEE_Confort & hexa(i)
+                IEEE_Confort = IEEE_Confort & bits(i)
             Next
-            temp = hexa(24)
-            IEEE_Confort = IEEE_Confort & temp
+            IEEE_Confort = IEEE_Confort & bits(24)
             For i As Integer = 17 To 23 Step 1
-                IEEE_Confort = IEEE_Confort & hexa(i)
+                IEEE_Confort = IEEE_Confort & bits(i)
             Next
             ' The upper 7 exponent bits followed by the low bit from position 16 rebuild the
             ' exponent as one byte: for 1.0, "0111111" plus "1" gives 127.
             For i As Integer = 25 To 31 Step 1
-                IEEE_Confort = IEEE_Confort & hexa(i)
+                IEEE_Confort = IEEE_Confort & bits(i)
             Next
-            IEEE_Confort = IEEE_Confort & hexa(16)
-            msb = ""
-            lsb = ""
-            ex = ""
-            nb_ex = ""
+            IEEE_Confort = IEEE_Confort & bits(16)
+            octet1 = ""
+            octet2 = ""
+            octet3 = ""
+            octet4 = ""
             ' Splits the 32 characters into four 8-bit groups, each converted to a value from 0 to
             ' 255.
             For i As Integer = 0 To 7 Step 1
-                msb = msb & IEEE_Confort(i)
-                lsb = lsb & IEEE_Confort(8 + i)
-                ex = ex & IEEE_Confort(16 + i)
-                nb_ex = nb_ex & IEEE_Confort(24 + i)
+                octet1 = octet1 & IEEE_Confort(i)
+                octet2 = octet2 & IEEE_Confort(8 + i)
+                octet3 = octet3 & IEEE_Confort(16 + i)
+                octet4 = octet4 & IEEE_Confort(24 + i)
             Next
-            nb1 = decimal_binaire.convBinDec(msb)
-            nb2 = decimal_binaire.convBinDec(lsb)
-            nb3 = decimal_binaire.convBinDec(ex)
-            nb4 = decimal_binaire.convBinDec(nb_ex)
+            nb1 = decimal_binaire.convBinDec(octet1)
+            nb2 = decimal_binaire.convBinDec(octet2)
+            nb3 = decimal_binaire.convBinDec(octet3)
+            nb4 = decimal_binaire.convBinDec(octet4)
             ' Padding to three digits leaves the value unchanged, because Convert.ToByte parses
             ' "005" as 5.
             If nb1 < 100 Then
-                msb = "0" & nb1
+                octet1 = "0" & nb1
                 If nb1 < 10 Then
-                    msb = "00" & nb1
+                    octet1 = "00" & nb1
                 End If
             Else
-                msb = CStr(nb1)
+                octet1 = CStr(nb1)
             End If
             If nb2 < 100 Then
-                lsb = "0" & nb2
+                octet2 = "0" & nb2
                 If nb2 < 10 Then
-                    lsb = "00" & nb2
+                    octet2 = "00" & nb2
                 End If
             Else
-                lsb = CStr(nb2)
+                octet2 = CStr(nb2)
             End If
             If nb3 < 100 Then
-                ex = "0" & nb3
+                octet3 = "0" & nb3
                 If nb3 < 10 Then
-                    ex = "00" & nb3
+                    octet3 = "00" & nb3
                 End If
             Else
-                ex = CStr(nb3)
+                octet3 = CStr(nb3)
             End If
             If nb4 < 100 Then
-                nb_ex = "0" & nb4
+                octet4 = "0" & nb4
                 If nb4 < 10 Then
-                    nb_ex = "00" & nb4
+                    octet4 = "00" & nb4
                 End If
             Else
-                nb_ex = CStr(nb4)
+                octet4 = CStr(nb4)
             End If
-            IEEE_Table(0) = Convert.ToByte(msb)
-            IEEE_Table(1) = Convert.ToByte(lsb)
-            IEEE_Table(2) = Convert.ToByte(ex)
-            IEEE_Table(3) = Convert.ToByte(nb_ex)
+            IEEE_Table(0) = Convert.ToByte(octet1)
+            IEEE_Table(1) = Convert.ToByte(octet2)
+            IEEE_Table(2) = Convert.ToByte(octet3)
+            IEEE_Table(3) = Convert.ToByte(octet4)
             Return IEEE_Table
         End Function
     End Class

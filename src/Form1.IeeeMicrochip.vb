@@ -20,7 +20,6 @@ Partial Public Class form1
 
             Dim tr, s, str As String
             Dim rang As Integer
-            Dim C_TETE As String
             Dim C_SOUS1, C_SOUS2, C_SOUS3, C_SOUS4 As String
 
             IeeeToMicrochip = ""
@@ -41,9 +40,7 @@ Partial Public Class form1
             ' Bytes 0 and 1 are copied unchanged. Byte 2 is rebuilt from the first bit of byte 3
             ' followed by the low seven bits of byte 2. On a little-endian machine that first bit
             ' is the IEEE sign, so the sign ends up ahead of the top mantissa bits.
-            C_TETE = s(24)
-
-            str = str & C_TETE
+            str = str & s(24)
 
             For rang = 17 To 23
                 str = str & s(rang)
@@ -283,9 +280,7 @@ Partial Public Class form1
             For rang = 17 To 23
                 str = str & s(rang)
             Next
-            Dim test As String
-            test = s(16)
-            str = str & test
+            str = str & s(16)
 
             For rang = 24 To 30
                 str = str & s(rang)
