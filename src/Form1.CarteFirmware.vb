@@ -16,8 +16,6 @@ Imports GMap.NET.MapProviders
 Partial Public Class form1
     Inherits System.Windows.Forms.Form
 
-    'Requise par le Concepteur Windows Form
-
     ''' <summary>
     ''' A session starts with "moy" and the reply must be "envmoyd" followed by "ok". Every value is
     ''' rounded, turned into 4 bytes by IEEE_Microchip.IeeeToMicrochipByte, written, and the device
@@ -50,8 +48,6 @@ Partial Public Class form1
 
 
                 Threading.Thread.Sleep(1000)
-
-                j = 1
 
                 ' Zones run from 1 to 60. Entry 0 of num_moy_tab is never sent.
                 For j = 1 To 60
@@ -466,7 +462,7 @@ Partial Public Class form1
         End If
     End Sub
 
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles satellite.Click
+    Private Sub satellite_Click(sender As Object, e As EventArgs) Handles satellite.Click
         carte2.MapProvider = GMapProviders.GoogleSatelliteMap
     End Sub
 
@@ -494,13 +490,9 @@ Partial Public Class form1
 
                     If ligne IsNot Nothing Then
 
-                        Dim result4 = Enumerable.Range(0, ligne.Length \ 2).[Select](Function(x) Convert.ToString(ligne.Substring(x * 2, 2)))
-
                         longueur_envoi_octet = (ligne.Length / 2) - 1
 
                         Dim elem(ligne.Length) As String
-
-                        Dim envoi_string(longueur_envoi_octet) As Byte
 
                         ReDim envoi_octets(longueur_envoi_octet)
 
@@ -666,7 +658,7 @@ Partial Public Class form1
 
     End Sub
 
-    Private Sub SplitContainer1_Panel1_Paint(sender As Object, e As PaintEventArgs) Handles SplitContainer1.Paint
+    Private Sub SplitContainer1_Paint(sender As Object, e As PaintEventArgs) Handles SplitContainer1.Paint
 
     End Sub
 

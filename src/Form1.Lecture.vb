@@ -52,8 +52,6 @@ Partial Public Class form1
                     num_point.Items.Clear()
                     type_pt.Items.Clear()
 
-                    point_tot_20 = 0
-
                     ' The first 300 slots of the current zone are zeroed, so points from an
                     ' earlier, longer file do not linger past the new ones.
                     For point_tot_20 = 0 To 299

@@ -13,7 +13,7 @@ Partial Public Class form1
     ''' Keeps the parallel lists aligned, so that one row reads as one point across every column:
     ''' the other lists follow this row's scroll position and selection.
     ''' </summary>
-    Private Sub longitudelist3_SelectedIndexChanged(sender As Object, e As EventArgs) Handles longitudelist3.SelectedIndexChanged, longitudelist2.SelectedIndexChanged, longitudelist1.SelectedIndexChanged, latitudelist3.SelectedIndexChanged, latitudelist2.SelectedIndexChanged, latitudelist1.SelectedIndexChanged, distancelist.SelectedIndexChanged
+    Private Sub listes_SelectedIndexChanged(sender As Object, e As EventArgs) Handles longitudelist3.SelectedIndexChanged, longitudelist2.SelectedIndexChanged, longitudelist1.SelectedIndexChanged, latitudelist3.SelectedIndexChanged, latitudelist2.SelectedIndexChanged, latitudelist1.SelectedIndexChanged, distancelist.SelectedIndexChanged
 
         modif1 = 1
         ' Lists are synced in pairs: each latitude list follows its longitude partner, num_point
@@ -407,7 +407,6 @@ Partial Public Class form1
                         lonBytes = BitConverter.GetBytes(intLon)
 
                         ' Envoi binaire
-                        ' Ici, pas de ToString().
                         ' On écrit directement les 4 octets de latBytes, puis les 4 octets de lonBytes sous la même trame
                         SerialPort1.Write(latBytes, 0, 4)
                         SerialPort1.Write(lonBytes, 0, 4)
@@ -417,7 +416,7 @@ Partial Public Class form1
                         ' in bytes 4 to 7, in the order written.
                         Dim retourBytes As Byte() = LireOctetsExactement(SerialPort1, 8)
 
-                        ' )) Vérifier l'intégrité : latitude
+                        ' Vérifier l'intégrité : latitude
                         For k = 0 To 3
                             If latBytes(k) <> retourBytes(k) Then
                                 MessageBox.Show("echec latitude.")
@@ -425,7 +424,7 @@ Partial Public Class form1
                             End If
                         Next
 
-                        ' )) Vérifier l'intégrité : longitude
+                        ' Vérifier l'intégrité : longitude
                         For k = 0 To 3
                             If lonBytes(k) <> retourBytes(k + 4) Then
                                 MessageBox.Show("echec longitude.")
